@@ -38,8 +38,8 @@ Public Class ThirdPartyForm
         DataGridView1.ColumnCount = 6
 
         DataGridView1.Columns(0).Name = "ID"
-        ' Width 0 hides the ID, but cell 0 still holds it for acceptance.
-        DataGridView1.Columns(0).Width = 0
+        ' The ID column is kept at its narrowest; cell 0 still holds the ID for acceptance.
+        DataGridView1.Columns(0).Width = DataGridView1.Columns(0).MinimumWidth
         DataGridView1.Columns(1).Name = "Cli"
         DataGridView1.Columns(1).Width = 50
         DataGridView1.Columns(2).Name = "Pro"

@@ -9,7 +9,7 @@ Public Class frmfichero
         dc.Add("0", "-Sin especificar-")
 
         ' Add throws if the user id also converts to "0", since dictionary keys must be unique.
-        dc.Add(CStr(NorvinoUserId), lnxuser_display)
+        dc.Add(CStr(LnxUserId), lnxuser_display)
 
         CBPropietario.DataSource = New BindingSource(dc, Nothing)
 

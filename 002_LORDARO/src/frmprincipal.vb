@@ -270,8 +270,8 @@ Public Class frmprincipal
         DGVModulos.ColumnCount = 2
 
         DGVModulos.Columns(0).Name = "ID"
-        ' A width of 0 hides the id column, but DGVModulos_Click still reads the id from it.
-        DGVModulos.Columns(0).Width = 0
+        ' The id column is kept at its narrowest, and DGVModulos_Click reads the id from it.
+        DGVModulos.Columns(0).Width = DGVModulos.Columns(0).MinimumWidth
 
         DGVModulos.Columns(1).Name = "Módulo"
         DGVModulos.Columns(1).Width = 300
@@ -290,9 +290,9 @@ Public Class frmprincipal
             Case "0"
                 frmfichero.ShowDialog()
             Case "2000"
-                frm2000.ShowDialog()
+                ThirdPartyForm.ShowDialog()
             Case "4000"
-                frm4000.ShowDialog()
+                AssetDocumentsForm.ShowDialog()
             Case "20000"
                 frmxetames.ShowDialog()
         End Select

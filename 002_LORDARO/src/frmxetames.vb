@@ -38,13 +38,13 @@ Public Class frmxetames
     End Sub
     ''' <summary>
     ''' Called before every search, so the grid only ever holds the latest results. Column 0 carries
-    ''' the record id that the accept handler reads through Cells(0), even at width 0.
+    ''' the record id that the accept handler reads through Cells(0), at the column's narrowest width.
     ''' </summary>
     Private Sub av_LimpiaRejilla()
         Me.av_dgvalbaranes.RowCount = 0
         av_dgvalbaranes.ColumnCount = 5
         av_dgvalbaranes.Columns(0).Name = "ID"
-        av_dgvalbaranes.Columns(0).Width = 0
+        av_dgvalbaranes.Columns(0).Width = av_dgvalbaranes.Columns(0).MinimumWidth
         av_dgvalbaranes.Columns(1).Name = "Serie"
         av_dgvalbaranes.Columns(1).Width = 100
         av_dgvalbaranes.Columns(2).Name = "Codigo"
@@ -58,7 +58,7 @@ Public Class frmxetames
         Me.cnt_dgvcontratos.RowCount = 0
         cnt_dgvcontratos.ColumnCount = 5
         cnt_dgvcontratos.Columns(0).Name = "ID"
-        cnt_dgvcontratos.Columns(0).Width = 0
+        cnt_dgvcontratos.Columns(0).Width = cnt_dgvcontratos.Columns(0).MinimumWidth
         cnt_dgvcontratos.Columns(1).Name = "Serie"
         cnt_dgvcontratos.Columns(1).Width = 100
         cnt_dgvcontratos.Columns(2).Name = "Codigo"
@@ -72,7 +72,7 @@ Public Class frmxetames
         Me.ret_dgvretimbres.RowCount = 0
         Me.ret_dgvretimbres.ColumnCount = 5
         Me.ret_dgvretimbres.Columns(0).Name = "ID"
-        Me.ret_dgvretimbres.Columns(0).Width = 0
+        Me.ret_dgvretimbres.Columns(0).Width = Me.ret_dgvretimbres.Columns(0).MinimumWidth
         Me.ret_dgvretimbres.Columns(1).Name = "Serie"
         Me.ret_dgvretimbres.Columns(1).Width = 100
         Me.ret_dgvretimbres.Columns(2).Name = "Codigo"

@@ -3,7 +3,7 @@
 ''' synchronizes access between threads.
 ''' </summary>
 Module modlordaro
-    Public NorvinoUserId As Long
+    Public LnxUserId As Long
     Public lnxuser_display As String
     Public sftpuser As String
     Public sftppassword As String
@@ -13,7 +13,7 @@ Module modlordaro
     Public surlpassword As String
     Public slnxusername As String
     Public slnxpassword As String
-    Public NORVINO_ruta_fichero_subir As String
+    Public LNX_ruta_fichero_subir As String
     Public temp_nombreftp As String
     Public fichero_descripcion As String
     Public fichero_idpropietario As String
