@@ -1,11 +1,19 @@
 ''' <summary>
-''' Upload dialog opened by every Aceptar. When shown it sends LNX_ruta_fichero_subir to the FTP
-''' server under temp_nombreftp, registers it on the web server with the fichero_* values the
-''' calling form set, tells the result and closes.
+''' Upload dialog opened by every Aceptar. Each time it is shown it sends LNX_ruta_fichero_subir
+''' to the FTP server under temp_nombreftp, registers it on the web server with the fichero_*
+''' values the calling form set, tells the result and closes.
 ''' </summary>
 Public Class frmprocesosubida
 
-    Private Sub frmprocesosubida_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    ' The callers reuse the default instance, which raises Shown only the first time: each showing
+    ' starts its own upload, once the dialog is on screen.
+    Private Sub frmprocesosubida_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+        If Me.Visible Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf SubirFichero))
+        End If
+    End Sub
+
+    Private Sub SubirFichero()
         lblfichero.Text = IO.Path.GetFileName(LNX_ruta_fichero_subir)
 
         ' A name of its own for every upload, keeping the extension. The copy goes into the upload
