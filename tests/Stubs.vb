@@ -1,0 +1,32 @@
+''' <summary>
+''' Test helper: the running stand-ins' data (the copies that stubs/start.sh made in $LNX_STUBS).
+''' </summary>
+Friend Module Stubs
+    Friend ReadOnly Folder As String = If(Environment.GetEnvironmentVariable("LNX_STUBS"), "/tmp/lnx-stubs")
+    Friend ReadOnly DataFile As String = Path.Combine(Folder, "data.xml")
+    Friend ReadOnly FtpFolder As String = Path.Combine(Folder, "ftp")
+
+    ''' <summary>Puts the stand-in server's data back as stubs/data.xml has it.</summary>
+    Sub ResetData()
+        Dim repo As String = Application.StartupPath
+        Do Until File.Exists(Path.Combine(repo, "stubs", "data.xml"))
+            repo = Path.GetDirectoryName(repo)
+        Loop
+        File.Copy(Path.Combine(repo, "stubs", "data.xml"), DataFile, True)
+    End Sub
+
+    Function Data() As XmlDocument
+        Dim doc As New XmlDocument()
+        doc.Load(DataFile)
+        Return doc
+    End Function
+
+    ''' <summary>Queues a print job on the running server, as the web application would.</summary>
+    Sub QueueJob(printer As String, jobfile As String)
+        Dim doc As XmlDocument = Data()
+        Dim job As XmlElement = doc.CreateElement("printjob")
+        job.InnerXml = "<printer>" & printer & "</printer><jobfile>" & jobfile & "</jobfile>"
+        doc.SelectSingleNode("/lnxgest/printjobs").AppendChild(job)
+        doc.Save(DataFile)
+    End Sub
+End Module
