@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Starts the stand-ins that ixnovia and LORDARO need, and waits until each answers:
-#   Xvfb on :99 (only when no DISPLAY is set), cupsd with the CUPS-PDF queue LNXTICKET (the Windows
+#   Xvfb on :99 (only when no DISPLAY is set; no window manager), cupsd with the CUPS-PDF queue LNXTICKET (the Windows
 #   printer's stand-in; PDFs land in $HOME/PDF), the FTP server (Debian's pyftpdlib) on 127.0.0.1:2121
 #   and the stand-in web server (StubServer) on 127.0.0.1:8765.
 # Both servers work on copies in $LNX_STUBS (default /tmp/lnx-stubs), so runs never change tracked
@@ -11,7 +11,11 @@ here=$(cd "$(dirname "$0")" && pwd)
 run=${LNX_STUBS:-/tmp/lnx-stubs}
 
 stop() {
-  [ -f "$run/pids" ] && while read -r pid; do kill "$pid" 2>/dev/null; done < "$run/pids"
+  [ -f "$run/pids" ] || return 0
+  while read -r pid; do
+    kill "$pid" 2>/dev/null
+    for _ in $(seq 1 50); do kill -0 "$pid" 2>/dev/null || break; sleep 0.1; done
+  done < "$run/pids"
   rm -f "$run/pids"
 }
 if [ "${1:-}" = stop ]; then stop; exit 0; fi
@@ -27,7 +31,8 @@ mkdir -p "$run/ftp" "$HOME/PDF"
 cp "$here/data.xml" "$run/data.xml"
 cp "$here"/ftp/* "$run/ftp/"
 
-if [ -z "${DISPLAY:-}" ] && ! [ -e /tmp/.X11-unix/X99 ]; then
+if [ -z "${DISPLAY:-}" ] && ! pgrep -f "Xvfb :99" >/dev/null; then
+  rm -f /tmp/.X11-unix/X99 /tmp/.X99-lock
   Xvfb :99 -screen 0 1024x768x24 -nolisten tcp >"$run/xvfb.log" 2>&1 &
   echo $! >> "$run/pids"
   waitfor Xvfb "[ -e /tmp/.X11-unix/X99 ]"
@@ -36,6 +41,7 @@ fi
 if ! lpstat -r 2>/dev/null | grep -q 'is running'; then
   cupsd
   waitfor cupsd "lpstat -r | grep -q 'is running'"
+  pgrep -x cupsd >> "$run/pids"
 fi
 lpadmin -p LNXTICKET -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null
 

@@ -1,10 +1,13 @@
 ''' <summary>
-''' Test helper: the running stand-ins' data (the copies that stubs/start.sh made in $LNX_STUBS).
+''' Test helper: the running stand-ins' data (the copies that stubs/start.sh made in $LNX_STUBS),
+''' and the program's own cfpc.xml beside this assembly.
 ''' </summary>
 Friend Module Stubs
     Friend ReadOnly Folder As String = If(Environment.GetEnvironmentVariable("LNX_STUBS"), "/tmp/lnx-stubs")
     Friend ReadOnly DataFile As String = Path.Combine(Folder, "data.xml")
     Friend ReadOnly FtpFolder As String = Path.Combine(Folder, "ftp")
+    ''' <summary>Where the CUPS-PDF queue, the Windows printer's stand-in, puts what it prints.</summary>
+    Friend ReadOnly PdfFolder As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
 
     ''' <summary>Puts the stand-in server's data back as stubs/data.xml has it.</summary>
     Sub ResetData()
@@ -28,5 +31,18 @@ Friend Module Stubs
         job.InnerXml = "<printer>" & printer & "</printer><jobfile>" & jobfile & "</jobfile>"
         doc.SelectSingleNode("/lnxgest/printjobs").AppendChild(job)
         doc.Save(DataFile)
+    End Sub
+
+    ''' <summary>Runs act with a text of the program's cfpc.xml replaced, then puts the file back.</summary>
+    Sub WithConfig(text As String, replacement As String, act As Action)
+        Dim cfpc As String = Path.Combine(Application.StartupPath, "cfpc.xml")
+        Dim config As String = File.ReadAllText(cfpc)
+        Assert.Contains(text, config)
+        File.WriteAllText(cfpc, config.Replace(text, replacement))
+        Try
+            act()
+        Finally
+            File.WriteAllText(cfpc, config)
+        End Try
     End Sub
 End Module

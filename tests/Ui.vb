@@ -108,15 +108,42 @@ Friend Module Ui
         Return If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
     End Function
 
-    ''' <summary>Pumps the UI thread's messages until done() holds; fails after seconds.</summary>
+    ''' <summary>
+    ''' Pumps the UI thread's messages until done() holds, or an event handler has failed; fails
+    ''' after seconds.
+    ''' </summary>
     Sub WaitFor(done As Func(Of Boolean), seconds As Integer)
         Dim limit As Date = Date.Now.AddSeconds(seconds)
-        Do Until done()
+        Do Until failure IsNot Nothing OrElse done()
             Assert.True(Date.Now < limit, "timed out")
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         Loop
     End Sub
+
+    ''' <summary>Prints the dialog's text, then answers it: for a test program run by RunSelf.</summary>
+    Function Printing(answer As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Console.WriteLine(TextOf(f))
+                   answer(f)
+               End Sub
+    End Function
+
+    ''' <summary>Runs this test program as a process of its own and returns what it printed.</summary>
+    Function RunSelf(ParamArray args() As String) As String
+        ' CodeBase is where the assembly was loaded from, not xunit's shadow copy of it.
+        Dim self As String = New Uri(Reflection.Assembly.GetExecutingAssembly().CodeBase).LocalPath
+        Dim info As New ProcessStartInfo("mono", String.Join(" ", {self}.Concat(args))) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(info)
+            Dim output As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
+            If Not p.WaitForExit(90000) Then
+                p.Kill()
+                Assert.True(False, "the program did not end: " & output.Result)
+            End If
+            Return output.Result
+        End Using
+    End Function
 
     ''' <summary>
     ''' Raises an event that has no Perform method (a grid's Click, a box's LostFocus or KeyDown)

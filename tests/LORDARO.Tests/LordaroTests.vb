@@ -34,16 +34,6 @@ Public Class LordaroTests
         Return Stubs.Data().SelectNodes("/lnxgest/ficheros/fichero").Cast(Of XmlNode)().ToArray()
     End Function
 
-    Private Function Run(program As String, ParamArray args() As String) As String
-        Dim info As New ProcessStartInfo("mono", String.Join(" ", {program}.Concat(args))) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True}
-        Using p As Process = Process.Start(info)
-            Dim output As String = p.StandardOutput.ReadToEnd()
-            Assert.True(p.WaitForExit(60000), "the program did not end")
-            Return output
-        End Using
-    End Function
-
     <Fact>
     Public Sub Start_EmptiesUploadSignsInAndListsOnlyItsModules()
         Dim stale As String = Path.Combine(Application.StartupPath, "upload", "stale.txt")
@@ -67,13 +57,13 @@ Public Class LordaroTests
 
     <Fact>
     Public Sub Start_WithDateAndSubject_TurnsUnderscoreSlashIntoSpaces()
-        Dim output As String = Run(Path.Combine(Application.StartupPath, "LORDARO.Tests.exe"), "/tmp/a.pdf", "2021-02-01_/10:00", "Factura_/de_/enero")
+        Dim output As String = Ui.RunSelf("/tmp/a.pdf", "2021-02-01_/10:00", "Factura_/de_/enero")
         Assert.EndsWith("/tmp/a.pdf|2021-02-01 10:00|Factura de enero" & Environment.NewLine, output)
     End Sub
 
     <Fact>
     Public Sub Start_WithoutFile_AsksForOneAndEndsOnCancel()
-        Dim output As String = Run(Path.Combine(Application.StartupPath, "LORDARO.Tests.exe"))
+        Dim output As String = Ui.RunSelf()
         Dim lines = output.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
         Assert.Equal("Seleccione archivo", lines(0))
         Assert.Equal(2, lines.Length)
@@ -81,27 +71,21 @@ Public Class LordaroTests
 
     <Fact>
     Public Sub Start_WithBadLogin_ShowsNoUserAndNoModules()
-        Dim cfpc As String = Path.Combine(Application.StartupPath, "cfpc.xml")
-        Dim good As String = File.ReadAllText(cfpc)
-        File.WriteAllText(cfpc, good.Replace("<lnxpassword>lordaro<", "<lnxpassword>wrong<"))
-        Try
-            Ui.Run(Sub()
-                       Using f As New frmprincipal()
-                           f.Show()
-                           Assert.Equal("Login", f.lblLogin.Text)
-                           Assert.Equal(0, f.DGVModulos.Rows.Count)
-                           Assert.Contains("<error>", f.txtXMLviewer.Text)
-                       End Using
-                   End Sub)
-        Finally
-            File.WriteAllText(cfpc, good)
-            ' Signs in again, as the other tests expect.
-            Ui.Run(Sub()
-                       Using f As New frmprincipal()
-                           f.Show()
-                       End Using
-                   End Sub)
-        End Try
+        Stubs.WithConfig("<lnxpassword>lordaro<", "<lnxpassword>wrong<",
+                         Sub() Ui.Run(Sub()
+                                          Using f As New frmprincipal()
+                                              f.Show()
+                                              Assert.Equal("Login", f.lblLogin.Text)
+                                              Assert.Equal(0, f.DGVModulos.Rows.Count)
+                                              Assert.Contains("<error>", f.txtXMLviewer.Text)
+                                          End Using
+                                      End Sub))
+        ' Signs in again, as the other tests expect.
+        Ui.Run(Sub()
+                   Using f As New frmprincipal()
+                       f.Show()
+                   End Using
+               End Sub)
     End Sub
 
     <Fact>

@@ -13,16 +13,9 @@ Public Module Program
     Sub Main()
         Dim answers As Action(Of Form)() = {}
         If Environment.GetCommandLineArgs().Length = 1 Then
-            answers = {Printing(Ui.Ok), Printing(Ui.Cancel)}
+            answers = {Ui.Printing(Ui.Ok), Ui.Printing(Ui.Cancel)}
         End If
         Ui.Run(Sub() Global.LORDARO.My.MyProject.Forms.frmprincipal.Show(), answers)
         Console.WriteLine(modlordaro.LNX_ruta_fichero_subir & "|" & modlordaro.varFecha & "|" & modlordaro.varAsunto)
     End Sub
-
-    Private Function Printing(answer As Action(Of Form)) As Action(Of Form)
-        Return Sub(f)
-                   Console.WriteLine(Ui.TextOf(f))
-                   answer(f)
-               End Sub
-    End Function
 End Module
