@@ -29,6 +29,12 @@ Public Class LordaroTests
                End Sub, answers)
     End Sub
 
+    ''' <summary>Types the asset number and leaves the box, as the user does.</summary>
+    Private Sub LookUpAsset(a As AssetDocumentsForm, id As Integer)
+        a.txtidactivo.Value = id
+        Ui.Raise(a.txtidactivo, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
     ''' <summary>The files the stand-in server has recorded, newest last.</summary>
     Private Function Recorded() As XmlNode()
         Return Stubs.Data().SelectNodes("/lnxgest/ficheros/fichero").Cast(Of XmlNode)().ToArray()
@@ -128,8 +134,7 @@ Public Class LordaroTests
     Public Sub Asset_ShowsItWithDayMonthYearDatesAndUploadsLinkedToIt()
         OpenModule("4000", Sub(f)
                                Dim a = DirectCast(f, AssetDocumentsForm)
-                               a.txtidactivo.Value = 5
-                               Ui.Raise(a.txtidactivo, "OnLostFocus", EventArgs.Empty)
+                               LookUpAsset(a, 5)
                                Assert.Equal("Portátil oficina", a.txtactivo_nombre.Text)
                                Assert.Equal("15/03/2021", a.txtactivo_falta.Text)
                                Assert.Equal("14/03/2024", a.txtactivo_vencimiento.Text)
@@ -147,11 +152,9 @@ Public Class LordaroTests
     Public Sub Asset_NotFoundOrNoDescription_UploadsNothing()
         OpenModule("4000", Sub(f)
                                Dim a = DirectCast(f, AssetDocumentsForm)
-                               a.txtidactivo.Value = 5
-                               Ui.Raise(a.txtidactivo, "OnLostFocus", EventArgs.Empty)
+                               LookUpAsset(a, 5)
                                a.btnactivo_Aceptar.PerformClick()
-                               a.txtidactivo.Value = 3
-                               Ui.Raise(a.txtidactivo, "OnLostFocus", EventArgs.Empty)
+                               LookUpAsset(a, 3)
                                Assert.Equal("", a.txtactivo_nombre.Text)
                                a.btnactivo_Aceptar.PerformClick()
                                a.Close()
