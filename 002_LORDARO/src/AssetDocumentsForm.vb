@@ -215,7 +215,7 @@ Public Class AssetDocumentsForm
 
             ' These values must all be set before ShowDialog, because the upload form reads them.
             fichero_loc_module = "IT_ACTIVO"
-            fichero_loc_idlinea0 = txtidactivo.Value
+            fichero_loc_idlinea0 = txtidactivo.Text
             fichero_loc_idlinea1 = "0"
             fichero_loc_idlinea2 = "0"
             fichero_loc_display = txtdescripcion.Text

@@ -31,7 +31,7 @@ Public Class LordaroTests
 
     ''' <summary>Types the asset number and leaves the box, as the user does.</summary>
     Private Sub LookUpAsset(a As AssetDocumentsForm, id As Integer)
-        a.txtidactivo.Value = id
+        a.txtidactivo.Text = CStr(id)
         Ui.Raise(a.txtidactivo, "OnLostFocus", EventArgs.Empty)
     End Sub
 
