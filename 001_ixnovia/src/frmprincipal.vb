@@ -43,7 +43,7 @@ Public Class frmprincipal
                 newprinter = oNode.SelectSingleNode("printername").InnerText
                 winprinter = oNode.SelectSingleNode("winprinter").InnerText
                 typeprinter = oNode.SelectSingleNode("type").InnerText
-                fechahoy = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss")
+                fechahoy = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
                 sTextoLOG = fechahoy & " - ADD Printer: " & newprinter & " [" & winprinter & "] Type: " & typeprinter
                 log.WriteLine(sTextoLOG)
 
@@ -64,7 +64,7 @@ Public Class frmprincipal
         Dim cadena As String
         Dim fechahoy As String
 
-        fechahoy = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss")
+        fechahoy = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
         rutaLOG = Application.StartupPath & "\registrolog.txt"
 
         sTextoLOG = fechahoy & " - Cargando CFPC.XML ==========="
@@ -109,7 +109,7 @@ Public Class frmprincipal
 
             timeprogress = oNode.SelectSingleNode("time").InnerText
             surlxml = oNode.SelectSingleNode("urlwebserver").InnerText
-            fechahoy = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss")
+            fechahoy = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
             sTextoLOG = fechahoy & " - Ruta Web Server: " & surlxml
             log.WriteLine(sTextoLOG)
 
@@ -122,6 +122,7 @@ Public Class frmprincipal
             slnxpassword = oNode.SelectSingleNode("lnxpassword").InnerText
 
 
+            sBuilder.Clear()
             hashedDataBytes = md5Hasher.ComputeHash(Encoding.Default.GetBytes(slnxpassword))
             For i = 0 To hashedDataBytes.Length - 1
                 sBuilder.AppendFormat("{0:x2}", hashedDataBytes(i))
@@ -160,7 +161,7 @@ Public Class frmprincipal
         btnstart.BackColor = Color.FromArgb(200, 200, 200)
         ProgressBar1.Value = 0
         tmrCheckweb.Enabled = False
-        Dim fechahoy As String = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss")
+        Dim fechahoy As String = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
         sTextoLOG = fechahoy & " - STOP SERVICE"
         log.WriteLine(sTextoLOG)
 
@@ -173,7 +174,7 @@ Public Class frmprincipal
         btnstart.BackColor = Color.FromArgb(0, 255, 0)
         ProgressBar1.Value = 0
         tmrCheckweb.Enabled = True
-        Dim fechahoy As String = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss")
+        Dim fechahoy As String = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
         sTextoLOG = fechahoy & " - START SERVICE"
         log.WriteLine(sTextoLOG)
 
@@ -211,70 +212,74 @@ Public Class frmprincipal
         Dim encoding As System.Text.UTF8Encoding
         Dim byteData As Byte()
 
-        data = "lnx_username=" & slnxusername & "&lnx_password=" & slnxpassword & "&lnx_module=print"
+        data = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=print"
         encoding = New UTF8Encoding
         byteData = encoding.GetBytes(data)
 
-        '============================================================================
-        If Rejilla.Rows.Count > 0 Then
-            For i = 0 To Rejilla.Rows.Count - 1
-                impresora = Rejilla.Rows(i).Cells(0).Value
-                impresoratipo = Rejilla.Rows(i).Cells(2).Value
+        Try
+            '============================================================================
+            If Rejilla.Rows.Count > 0 Then
+                For i = 0 To Rejilla.Rows.Count - 1
+                    impresora = Rejilla.Rows(i).Cells(0).Value
+                    impresoratipo = Rejilla.Rows(i).Cells(2).Value
 
 
-                host = surlxml & "index.php?printer=" & impresora
+                    host = surlxml & "index.php?printer=" & impresora
 
-                request = DirectCast(WebRequest.Create(host), HttpWebRequest)
-                If surlusername <> "" Then
-                    request.Credentials = New Net.NetworkCredential(surlusername, surlpassword)
-                End If
+                    request = DirectCast(WebRequest.Create(host), HttpWebRequest)
+                    If surlusername <> "" Then
+                        request.Credentials = New Net.NetworkCredential(surlusername, surlpassword)
+                    End If
 
-                request.Method = "POST"
-                request.KeepAlive = True
-                request.CookieContainer = cookieJar
-                request.ContentType = "application/x-www-form-urlencoded"
-                request.Referer = host
-                request.UserAgent = "Mozilla/5.0 (Windows; U; Windows NT 6.1; ru; rv:1.9.2.3) Gecko/20100401 Firefox/4.0 (.NET CLR 3.5.30729)"
-                request.ContentLength = byteData.Length
-                datastream = request.GetRequestStream
-                datastream.Write(byteData, 0, byteData.Length)
-                datastream.Close()
+                    request.Method = "POST"
+                    request.KeepAlive = True
+                    request.CookieContainer = cookieJar
+                    request.ContentType = "application/x-www-form-urlencoded"
+                    request.Referer = host
+                    request.UserAgent = "Mozilla/5.0 (Windows; U; Windows NT 6.1; ru; rv:1.9.2.3) Gecko/20100401 Firefox/4.0 (.NET CLR 3.5.30729)"
+                    request.ContentLength = byteData.Length
+                    datastream = request.GetRequestStream
+                    datastream.Write(byteData, 0, byteData.Length)
+                    datastream.Close()
 
-                response = DirectCast(request.GetResponse, HttpWebResponse)
+                    response = DirectCast(request.GetResponse, HttpWebResponse)
 
-                cookieJar.Add(response.Cookies)
-                cookies = cookieJar
-                reader = New StreamReader(response.GetResponseStream)
-                cadena = reader.ReadToEnd()
+                    cookieJar.Add(response.Cookies)
+                    cookies = cookieJar
+                    reader = New StreamReader(response.GetResponseStream)
+                    cadena = reader.ReadToEnd()
+                    response.Close()
 
 
-                txtXMLviewer.Text = cadena
-                Dim writerXML As New StreamWriter(Application.StartupPath & "\temp\temporal.xml")
+                    txtXMLviewer.Text = cadena
+                    Dim writerXML As New StreamWriter(Application.StartupPath & "\temp\temporal.xml")
 
-                writerXML.Write(txtXMLviewer.Text)
-                writerXML.Close()
-                xmlwork.LoadXml(txtXMLviewer.Text)
-                Dim Nodes As XmlNodeList = xmlwork.DocumentElement.SelectNodes("/obbemex/userparam")
-                For Each oNode As XmlNode In Nodes
-                    lblLogin.Text = "Login: " & oNode.SelectSingleNode("lnxuserdisplay").InnerText
+                    writerXML.Write(txtXMLviewer.Text)
+                    writerXML.Close()
+                    xmlwork.LoadXml(txtXMLviewer.Text)
+                    Dim Nodes As XmlNodeList = xmlwork.DocumentElement.SelectNodes("/obbemex/userparam")
+                    For Each oNode As XmlNode In Nodes
+                        lblLogin.Text = "Login: " & oNode.SelectSingleNode("lnxuserdisplay").InnerText
+                    Next
+
+                    Dim Nodesold As XmlNodeList = xmlwork.DocumentElement.SelectNodes("/obbemex/printjob")
+                    For Each oNode As XmlNode In Nodesold
+                        ListBox1.Items.Add(impresora & " - " & oNode.SelectSingleNode("jobfile").InnerText)
+                        imprimirficheroftp(impresora, oNode.SelectSingleNode("jobfile").InnerText, impresoratipo)
+                        fechahoy = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
+                        sTextoLOG = fechahoy & " - Printing: " & impresora & " [" & oNode.SelectSingleNode("jobfile").InnerText & "]"
+                        log.WriteLine(sTextoLOG)
+                        txtLOG.Text = txtLOG.Text & vbCrLf & sTextoLOG
+                    Next
                 Next
 
-                Dim Nodesold As XmlNodeList = xmlwork.DocumentElement.SelectNodes("/obbemex/printjob")
-                For Each oNode As XmlNode In Nodesold
-                    ListBox1.Items.Add(impresora & " - " & oNode.SelectSingleNode("jobfile").InnerText)
-                    imprimirficheroftp(impresora, oNode.SelectSingleNode("jobfile").InnerText, impresoratipo)
-                    fechahoy = DateTime.Now.ToString("dd/MM/yyyy hh:mm:ss")
-                    sTextoLOG = fechahoy & " - Printing: " & impresora & " [" & oNode.SelectSingleNode("jobfile").InnerText & "]"
-                    log.WriteLine(sTextoLOG)
-                    txtLOG.Text = txtLOG.Text & vbCrLf & sTextoLOG
-                Next
-            Next
+            End If
+        Finally
+            log.Close()
 
-        End If
-        log.Close()
-
-        System.Threading.Thread.Sleep(500)
-        tmrCheckweb.Enabled = True
+            System.Threading.Thread.Sleep(500)
+            tmrCheckweb.Enabled = True
+        End Try
     End Sub
 
     Private Function imprimirficheroftp(ByVal impresora As String, ByVal nombrefichero As String, ByVal impresoratipo As String)
@@ -290,7 +295,7 @@ Public Class frmprincipal
         Dim reader As StreamReader
         Dim datastream As Stream
 
-        data = "lnx_username=" & slnxusername & "&lnx_password=" & slnxpassword & "&lnx_module=print"
+        data = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=print"
         cookieJar = New Net.CookieContainer
         Dim encoding As New System.Text.UTF8Encoding
         Dim byteData As Byte() = encoding.GetBytes(data)
@@ -323,6 +328,7 @@ Public Class frmprincipal
                 If impresora = impresoranombre Then
 
                     impresorawindows = Rejilla.Rows(i).Cells(1).Value
+                    Dim enimpresion As Boolean = False
                     If impresoratipo = "TXT" Then
                         imprimirticket(rutadestino, impresorawindows)
                     End If
@@ -336,14 +342,19 @@ Public Class frmprincipal
                             myProcess.StartInfo.CreateNoWindow = True
                             myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
-                            myProcess.Start()
-                            processinfo = myProcess.Id
-                            myProcess.WaitForExit(5000)
+                            If myProcess.Start() Then
+                                processinfo = myProcess.Id
+                                enimpresion = Not myProcess.WaitForExit(5000)
+                            Else
+                                ' The shell handed the file to a viewer that was already running.
+                                enimpresion = True
+                            End If
                             myProcess.Close()
                         End Using
 
                     End If
-                    File.Delete(rutadestino)
+                    ' A file still being printed stays in the spool, which is emptied at the next start.
+                    If Not enimpresion Then File.Delete(rutadestino)
 
                     Dim respuestaXML As New XmlDocument
                     Dim cadena As String
@@ -371,6 +382,7 @@ Public Class frmprincipal
 
                     reader = New StreamReader(response.GetResponseStream)
                     cadena = reader.ReadToEnd()
+                    response.Close()
                     txtXMLviewer.Text = cadena
 
                     Dim writerXML As New StreamWriter(Application.StartupPath & "\temp\temporal.xml")
@@ -391,14 +403,13 @@ Public Class frmprincipal
 error1:
         MessageBox.Show(msgerror)
         msgerror = ""
-        End
 
         Return ""
     End Function
 
     Private Sub tmrCheckweb_Tick(sender As Object, e As EventArgs) Handles tmrCheckweb.Tick
         If ProgressBar1.Value < ProgressBar1.Maximum Then
-            ProgressBar1.Value = ProgressBar1.Value + 100
+            ProgressBar1.Value = Math.Min(ProgressBar1.Value + 100, ProgressBar1.Maximum)
         Else
             ProgressBar1.Value = 0
             LeerTrabajosweb()
@@ -491,10 +502,12 @@ error1:
                 ypos = oNode.SelectSingleNode("ypos").InnerText
 
                 If fontstyletext = "Regular" Then
+                    printFont.Dispose()
                     printFont = New Font(fontname, fontsize, FontStyle.Regular)
                 End If
 
                 If fontstyletext = "Bold" Then
+                    printFont.Dispose()
                     printFont = New Font(fontname, fontsize, FontStyle.Bold)
                 End If
 
@@ -520,6 +533,7 @@ error1:
                 ypos = oNode.SelectSingleNode("ypos").InnerText
 
             End If
+            printFont.Dispose()
 
         Next
 

@@ -24,6 +24,20 @@ Public Class IxnoviaTests
         Return Stubs.Data().SelectNodes("/lnxgest/printjobs/printjob").Count
     End Function
 
+    ''' <summary>Starts a print client on cfpc.xml with text replaced, polls once, stops, then checks it.</summary>
+    Private Sub PollOnceWith(text As String, replacement As String, check As Action(Of frmprincipal))
+        Stubs.WithConfig(text, replacement,
+                         Sub() Ui.Run(Sub()
+                                          Using f As New frmprincipal()
+                                              f.Show()
+                                              f.btnstart.PerformClick()
+                                              Ui.WaitFor(Function() f.txtXMLviewer.Text <> "", 20)
+                                              f.btnstop.PerformClick()
+                                              check(f)
+                                          End Using
+                                      End Sub))
+    End Sub
+
     <Fact>
     Public Sub Start_EmptiesTheSpoolListsThePrintersAndLogs()
         File.WriteAllText(Path.Combine(Spool, "old.xml"), "x")
@@ -57,6 +71,11 @@ Public Class IxnoviaTests
         Dim lines = File.ReadAllLines(Log)
         Assert.EndsWith(" - START SERVICE", lines(lines.Length - 2))
         Assert.EndsWith(" - STOP SERVICE", lines(lines.Length - 1))
+    End Sub
+
+    <Fact>
+    Public Sub StartAndStop_TimeNotAMultipleOf100_StillFillsTheBarAndPolls()
+        PollOnceWith("<time>5000<", "<time>250<", Sub(f) Assert.Equal("Login: Caja 1", f.lblLogin.Text))
     End Sub
 
     <Fact>
@@ -105,31 +124,49 @@ Public Class IxnoviaTests
                                                                 End Sub))
         Assert.IsType(Of ComponentModel.Win32Exception)(failed.InnerException)
         Assert.Equal("%PDF-1.4 stand-in", File.ReadAllText(Path.Combine(Spool, "doc0001.pdf")))
-        ' The failed poll left registrolog.txt open: let it go, as the process's end would.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
     End Sub
 
     <Fact>
-    Public Sub Poll_JobThatCannotBeFetched_SaysSoAndEndsTheProgram()
+    Public Sub Poll_JobThatCannotBeFetched_SaysSoAtEachPoll()
         Stubs.QueueJob("TICKET1", "missing.xml")
-        Assert.Contains("Error descargando missing.xml", Ui.RunSelf())
+        Dim output As String = Ui.RunSelf()
+        Assert.Equal({"Error descargando missing.xml", "Error descargando missing.xml"}, output.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+    End Sub
+
+    <Fact>
+    Public Sub Poll_ServerNotAnswering_ClosesTheLogAndPollsAgain()
+        Stubs.WithConfig(":8765/", ":8799/",
+                         Sub()
+                             Dim f As frmprincipal = Nothing
+                             Dim failed = Assert.ThrowsAny(Of Exception)(Sub() Ui.Run(Sub()
+                                                                                         f = New frmprincipal()
+                                                                                         f.Show()
+                                                                                         f.btnstart.PerformClick()
+                                                                                         Ui.WaitFor(Function() False, 20)
+                                                                                     End Sub))
+                             Assert.IsType(Of Net.WebException)(failed.InnerException)
+                             Ui.Run(Sub()
+                                        Assert.True(f.tmrCheckweb.Enabled)
+                                        f.btnstop.PerformClick()
+                                        f.Dispose()
+                                    End Sub)
+                         End Sub)
+        Assert.EndsWith(" - STOP SERVICE", File.ReadAllLines(Log).Last())
+    End Sub
+
+    <Fact>
+    Public Sub Poll_WithAPlusInTheUserName_SignsIn()
+        PollOnceWith("<lnxuser>caja1<", "<lnxuser>caja+2<", Sub(f) Assert.Equal("Login: Caja 2", f.lblLogin.Text))
     End Sub
 
     <Fact>
     Public Sub Poll_WithBadLogin_ListsAndPrintsNothing()
-        Stubs.WithConfig("<lnxpassword>ticket<", "<lnxpassword>wrong<",
-                         Sub() Ui.Run(Sub()
-                                          Using f As New frmprincipal()
-                                              f.Show()
-                                              f.btnstart.PerformClick()
-                                              Ui.WaitFor(Function() f.txtXMLviewer.Text <> "", 20)
-                                              f.btnstop.PerformClick()
-                                              Assert.Contains("<error>", f.txtXMLviewer.Text)
-                                              Assert.Equal("Login: ", f.lblLogin.Text)
-                                              Assert.Empty(f.ListBox1.Items)
-                                          End Using
-                                      End Sub))
+        PollOnceWith("<lnxpassword>ticket<", "<lnxpassword>wrong<",
+                     Sub(f)
+                         Assert.Contains("<error>", f.txtXMLviewer.Text)
+                         Assert.Equal("Login: ", f.lblLogin.Text)
+                         Assert.Empty(f.ListBox1.Items)
+                     End Sub)
         Assert.Equal(1, QueuedJobs())
     End Sub
 

@@ -4,15 +4,15 @@
 Public Module Program
     ''' <summary>
     ''' Run as a process of its own (`mono ixnovia.Tests.exe`): starts the print client, presses
-    ''' START and prints each dialog's text, answering OK. A job that cannot be fetched ends the
-    ''' program there; otherwise this run fails after a minute.
+    ''' START and prints each dialog's text, answering OK, until two dialogs have been answered;
+    ''' otherwise this run fails after a minute.
     ''' </summary>
     Sub Main()
         Ui.Run(Sub()
                    Dim form As New frmprincipal()
                    form.Show()
                    form.btnstart.PerformClick()
-                   Ui.WaitFor(Function() False, 60)
-               End Sub, Ui.Printing(Ui.Ok))
+                   Ui.WaitFor(Function() Ui.Dialogs.Count = 2, 60)
+               End Sub, Ui.Printing(Ui.Ok), Ui.Printing(Ui.Ok))
     End Sub
 End Module
