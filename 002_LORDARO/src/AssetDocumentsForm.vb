@@ -54,7 +54,7 @@ Public Class AssetDocumentsForm
     End Sub
     ''' <summary>
     ''' Looks up the asset number in txtidactivo on the server and fills the read-only fields. If
-    ''' the response holds no activo node, varlisto and the fields keep their previous values.
+    ''' the response holds no activo node, the fields keep their previous values and varlisto is 0.
     ''' </summary>
     Private Sub CargaActivo()
         '//////////////////////////////////////////////////////////
@@ -71,7 +71,7 @@ Public Class AssetDocumentsForm
         Dim enc As New System.Text.UTF8Encoding()
 
         myData =
-        "lnx_username=" & slnxusername & _
+        "lnx_username=" & Uri.EscapeDataString(slnxusername) & _
 "&lnx_password=" & slnxpassword & _
 "&lnx_module=lnxit" & _
 "&lnx_cmd=showidactivo" & _
@@ -105,6 +105,7 @@ Public Class AssetDocumentsForm
         mycookie.Add(myResponse.Cookies)
         Dim sr As StreamReader = New StreamReader(myResponse.GetResponseStream())
         Dim result As String = sr.ReadToEnd()
+        myResponse.Close()
 
         frmprincipal.txtXMLviewer.Text = result
         'Write text
@@ -125,6 +126,7 @@ Public Class AssetDocumentsForm
 
         Dim varfcad() As String
 
+        varlisto = 0
         For Each nodo In listadppal
             ' Compares the id text as a number. A non-numeric id throws instead of reaching the
             ' not-found branch.
@@ -165,6 +167,8 @@ Public Class AssetDocumentsForm
         txtactivo_estado.Text = ""
         txtactivo_tratamiento.Text = ""
         txtactivo_notas.Text = ""
+        txtactivo_falta.Text = ""
+        txtactivo_vencimiento.Text = ""
     End Sub
 
     Private Sub txtidactivo_ValueChanged(sender As Object, e As EventArgs) Handles txtidactivo.ValueChanged
@@ -249,7 +253,7 @@ Public Class AssetDocumentsForm
         Dim enc As New System.Text.UTF8Encoding()
 
         myData =
-        "lnx_username=" & slnxusername & _
+        "lnx_username=" & Uri.EscapeDataString(slnxusername) & _
 "&lnx_password=" & slnxpassword & _
 "&lnx_module=lnxit" & _
 "&lnx_cmd=documsearch" & _
@@ -278,6 +282,7 @@ Public Class AssetDocumentsForm
         mycookie.Add(myResponse.Cookies)
         Dim sr As StreamReader = New StreamReader(myResponse.GetResponseStream())
         Dim result As String = sr.ReadToEnd()
+        myResponse.Close()
 
         frmprincipal.txtXMLviewer.Text = result
         'Write text

@@ -70,8 +70,8 @@ Public Class ThirdPartyForm
         Dim cookie As CookieContainer
         Dim cookieJar As New CookieContainer()
 
-        ' Escaping the search text keeps a typed & or = from splitting the form fields.
-        Dim postData As String = "lnx_username=" + slnxusername + "&lnx_password=" + slnxpassword + "&lnx_module=terceros&lnx_cmd=tercerosallsearch&lnx_search=" + Uri.EscapeDataString(txttercero.Text)
+        ' Escaping the user name and the search text keeps a & or = in them from splitting the form fields.
+        Dim postData As String = "lnx_username=" + Uri.EscapeDataString(slnxusername) + "&lnx_password=" + slnxpassword + "&lnx_module=terceros&lnx_cmd=tercerosallsearch&lnx_search=" + Uri.EscapeDataString(txttercero.Text)
 
         Dim encoding As New System.Text.UTF8Encoding
         Dim byteData() As Byte = encoding.GetBytes(postData)
@@ -106,6 +106,7 @@ Public Class ThirdPartyForm
 
         Dim postreqreader As New StreamReader(postresponse.GetResponseStream())
         result = postreqreader.ReadToEnd
+        postresponse.Close()
 
         Dim streamWriter As StreamWriter
 

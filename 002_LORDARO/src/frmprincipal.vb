@@ -96,6 +96,7 @@ Public Class frmprincipal
             ' The server receives the password as an MD5 hash in lowercase hex. It is hashed from
             ' the system ANSI code page bytes, so the same text gives 16 bytes and 32 characters,
             ' with byte 10 written as "0a".
+            sBuilder.Clear()
             hash = md5.ComputeHash(Encoding.Default.GetBytes(slnxpassword))
 
             For i As Integer = 0 To hash.Length - 1
@@ -124,7 +125,7 @@ Public Class frmprincipal
         Dim cookieJar As CookieContainer
         Dim tempCookies As New CookieContainer
 
-        Dim postData As String = "lnx_username=" + slnxusername + "&lnx_password=" + slnxpassword + "&lnx_module=print"
+        Dim postData As String = "lnx_username=" + Uri.EscapeDataString(slnxusername) + "&lnx_password=" + slnxpassword + "&lnx_module=print"
 
         Dim encoding As New UTF8Encoding
         Dim byteData As Byte() = encoding.GetBytes(postData)
@@ -159,6 +160,7 @@ Public Class frmprincipal
 
         Dim varLog As String
         varLog = postreqreader.ReadToEnd
+        postresponse.Close()
 
         txtXMLviewer.Text = varLog
 
@@ -197,7 +199,7 @@ Public Class frmprincipal
         Dim cookieJar As CookieContainer
         Dim tempCookies As New CookieContainer
 
-        Dim postData As String = "lnx_username=" + slnxusername + "&lnx_password=" + slnxpassword + "&lnx_module=core&lnx_cmd=modules"
+        Dim postData As String = "lnx_username=" + Uri.EscapeDataString(slnxusername) + "&lnx_password=" + slnxpassword + "&lnx_module=core&lnx_cmd=modules"
 
         Dim encoding As New UTF8Encoding
         Dim byteData As Byte() = encoding.GetBytes(postData)
@@ -229,6 +231,7 @@ Public Class frmprincipal
 
         Dim varLog As String
         varLog = postreqreader.ReadToEnd
+        postresponse.Close()
 
         txtXMLviewer.Text = varLog
 
@@ -284,6 +287,7 @@ Public Class frmprincipal
 
     Private Sub DGVModulos_Click(sender As Object, e As EventArgs) Handles DGVModulos.Click
         Dim varmodulo As String
+        If DGVModulos.CurrentRow Is Nothing Then Exit Sub
         ' The id is compared as text with the values added in CargaModulos.
         varmodulo = DGVModulos.CurrentRow.Cells(0).Value
         Select Case varmodulo

@@ -63,7 +63,7 @@ Public Class frmprocesosubida
             {"fichero_loc_publico", fichero_loc_publico},
             {"fichero_loc_idcat", fichero_loc_idcat}}
 
-        Dim postData As String = "lnx_username=" & slnxusername & "&lnx_password=" & slnxpassword & "&lnx_module=core&lnx_cmd=fileupload"
+        Dim postData As String = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=core&lnx_cmd=fileupload"
         For i As Integer = 0 To campos.GetUpperBound(0)
             postData = postData & "&" & campos(i, 0) & "=" & Uri.EscapeDataString(campos(i, 1))
         Next
@@ -88,6 +88,7 @@ Public Class frmprocesosubida
 
         Dim postreqreader As New IO.StreamReader(postReq.GetResponse().GetResponseStream())
         frmprincipal.txtXMLviewer.Text = postreqreader.ReadToEnd()
+        postreqreader.Close()
 
         Dim objWriter As New IO.StreamWriter(Application.StartupPath & "\temp\temporal.xml")
         objWriter.Write(frmprincipal.txtXMLviewer.Text)

@@ -94,7 +94,7 @@ Public Class frmxetames
         Dim xmlDoc As New XmlDocument
         Dim cookieJar As CookieContainer
         Dim lnxcookieJarRequest As New CookieContainer 'inici objecte Cookie CARRO
-        Dim sURIrequest As String = "lnx_username=" & slnxusername & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=avsearch&lnx_search=" & av_txtbuscar.Text
+        Dim sURIrequest As String = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=avsearch&lnx_search=" & Uri.EscapeDataString(av_txtbuscar.Text)
         Dim postData_bytes As Byte() = (New UTF8Encoding).GetBytes(sURIrequest)
         Dim hwrequest_object As Net.HttpWebRequest = Net.WebRequest.Create(UrlXml)
         ' HTTP credentials are attached only when surlusername is set. The business login always
@@ -119,6 +119,7 @@ Public Class frmxetames
         cookieJar = lnxcookieJarRequest
         Dim responseStream As StreamReader = New IO.StreamReader(hwresponse_object.GetResponseStream())
         Dim sResponsefromURL As String = responseStream.ReadToEnd
+        hwresponse_object.Close()
         frmprincipal.txtXMLviewer.Text = sResponsefromURL
         Dim lnxDocDescarga As String = Application.StartupPath + "\temp\temporal.xml"
         ' StreamWriter throws DirectoryNotFoundException if the temp folder under the startup path
@@ -179,7 +180,7 @@ Public Class frmxetames
         Dim xmlDoc As New XmlDocument
         Dim cookieJar As CookieContainer
         Dim lnxcookieJarRequest As New CookieContainer 'inici objecte Cookie CARRO
-        Dim sURIrequest As String = "lnx_username=" & slnxusername & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=cntsearch&lnx_search=" & cnt_txtbuscar.Text
+        Dim sURIrequest As String = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=cntsearch&lnx_search=" & Uri.EscapeDataString(cnt_txtbuscar.Text)
         Dim postData_bytes As Byte() = (New UTF8Encoding).GetBytes(sURIrequest)
         Dim hwrequest_object As Net.HttpWebRequest = Net.WebRequest.Create(UrlXml)
         If Not surlusername = "" Then hwrequest_object.Credentials = New NetworkCredential(surlusername, surlpassword)
@@ -198,6 +199,7 @@ Public Class frmxetames
         cookieJar = lnxcookieJarRequest
         Dim responseStream As StreamReader = New IO.StreamReader(hwresponse_object.GetResponseStream())
         Dim sResponsefromURL As String = responseStream.ReadToEnd
+        hwresponse_object.Close()
         frmprincipal.txtXMLviewer.Text = sResponsefromURL
         Dim lnxDocDescarga As String = Application.StartupPath + "\temp\temporal.xml"
         Dim escritor As New StreamWriter(lnxDocDescarga)
@@ -230,13 +232,13 @@ Public Class frmxetames
     End Sub
 
     Private Sub av_btnaceptar_Click(sender As Object, e As EventArgs) Handles av_btnaceptar.Click
-        ' varlisto ends at 1 only when the grid has rows and the search box is not blank.
+        ' varlisto ends at 1 only when the grid has rows and the description is not blank.
         If av_dgvalbaranes.Rows.Count > 0 Then
             varlisto = 1
         Else
             varlisto = 0
         End If
-        If Trim(av_txtbuscar.Text) = "" Then
+        If Trim(txtdescripcion.Text) = "" Then
             MsgBox("Escriba la descripción del fichero", vbInformation)
             varlisto = 0
         End If
@@ -275,7 +277,7 @@ Public Class frmxetames
         Else
             varlisto = 0
         End If
-        If Trim(cnt_txtbuscar.Text) = "" Then
+        If Trim(txtdescripcion.Text) = "" Then
             MsgBox("Escriba la descripción del fichero", vbInformation)
             varlisto = 0
         End If
@@ -313,7 +315,7 @@ Public Class frmxetames
         Dim xmlDoc As New XmlDocument
         Dim cookieJar As CookieContainer
         Dim lnxcookieJarRequest As New CookieContainer 'inici objecte Cookie CARRO
-        Dim sURIrequest As String = "lnx_username=" & slnxusername & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=retsearch&lnx_search=" & ret_txtbuscar.Text
+        Dim sURIrequest As String = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=retsearch&lnx_search=" & Uri.EscapeDataString(ret_txtbuscar.Text)
         Dim postData_bytes As Byte() = (New UTF8Encoding).GetBytes(sURIrequest)
         Dim hwrequest_object As Net.HttpWebRequest = Net.WebRequest.Create(UrlXml)
         If Not surlusername = "" Then hwrequest_object.Credentials = New NetworkCredential(surlusername, surlpassword)
@@ -332,6 +334,7 @@ Public Class frmxetames
         cookieJar = lnxcookieJarRequest
         Dim responseStream As StreamReader = New IO.StreamReader(hwresponse_object.GetResponseStream())
         Dim sResponsefromURL As String = responseStream.ReadToEnd
+        hwresponse_object.Close()
         frmprincipal.txtXMLviewer.Text = sResponsefromURL
         Dim lnxDocDescarga As String = Application.StartupPath + "\temp\temporal.xml"
         Dim escritor As New StreamWriter(lnxDocDescarga)
@@ -364,7 +367,7 @@ Public Class frmxetames
         Else
             varlisto = 0
         End If
-        If Trim(ret_txtbuscar.Text) = "" Then
+        If Trim(txtdescripcion.Text) = "" Then
             MsgBox("Escriba la descripción del fichero", vbInformation)
             varlisto = 0
         End If

@@ -35,6 +35,26 @@ Public Class LordaroTests
         Ui.Raise(a.txtidactivo, "OnLostFocus", EventArgs.Empty)
     End Sub
 
+    ''' <summary>Starts a main form on cfpc.xml with text replaced, which signs in as it says, then checks it.</summary>
+    Private Sub StartWith(text As String, replacement As String, check As Action(Of frmprincipal))
+        Stubs.WithConfig(text, replacement,
+                         Sub() Ui.Run(Sub()
+                                          Using f As New frmprincipal()
+                                              f.Show()
+                                              check(f)
+                                          End Using
+                                      End Sub))
+    End Sub
+
+    ''' <summary>Signs in again with the program's own cfpc.xml, as the other tests expect.</summary>
+    Private Sub SignInAgain()
+        Ui.Run(Sub()
+                   Using f As New frmprincipal()
+                       f.Show()
+                   End Using
+               End Sub)
+    End Sub
+
     ''' <summary>The files the stand-in server has recorded, newest last.</summary>
     Private Function Recorded() As XmlNode()
         Return Stubs.Data().SelectNodes("/lnxgest/ficheros/fichero").Cast(Of XmlNode)().ToArray()
@@ -77,21 +97,48 @@ Public Class LordaroTests
 
     <Fact>
     Public Sub Start_WithBadLogin_ShowsNoUserAndNoModules()
-        Stubs.WithConfig("<lnxpassword>lordaro<", "<lnxpassword>wrong<",
-                         Sub() Ui.Run(Sub()
-                                          Using f As New frmprincipal()
-                                              f.Show()
-                                              Assert.Equal("Login", f.lblLogin.Text)
-                                              Assert.Equal(0, f.DGVModulos.Rows.Count)
-                                              Assert.Contains("<error>", f.txtXMLviewer.Text)
-                                          End Using
-                                      End Sub))
-        ' Signs in again, as the other tests expect.
-        Ui.Run(Sub()
-                   Using f As New frmprincipal()
-                       f.Show()
-                   End Using
-               End Sub)
+        StartWith("<lnxpassword>lordaro<", "<lnxpassword>wrong<",
+                  Sub(f)
+                      Assert.Equal("Login", f.lblLogin.Text)
+                      Assert.Equal(0, f.DGVModulos.Rows.Count)
+                      Assert.Contains("<error>", f.txtXMLviewer.Text)
+                  End Sub)
+        SignInAgain()
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithAPlusInTheUserName_SignsInSearchesAndUploads()
+        Try
+            StartWith("<lnxuser>admin<", "<lnxuser>ana+lopez<",
+                      Sub(f)
+                          Assert.Equal("Login: Ana López", f.lblLogin.Text)
+                          Assert.Equal(4, f.DGVModulos.Rows.Count)
+                      End Sub)
+            OpenModule("2000", Sub(f)
+                                   Dim t = DirectCast(f, ThirdPartyForm)
+                                   t.txttercero.Text = "VILESA"
+                                   t.btnbuscatercero.PerformClick()
+                                   t.btnAceptar.PerformClick()
+                                   t.Close()
+                               End Sub, Ui.Wait, Ui.Ok)
+            Assert.Equal("8", Recorded().Single()("lnxuserid").InnerText)
+            OpenModule("4000", Sub(f)
+                                   Dim a = DirectCast(f, AssetDocumentsForm)
+                                   LookUpAsset(a, 5)
+                                   Assert.Equal("Portátil oficina", a.txtactivo_nombre.Text)
+                                   a.Close()
+                               End Sub)
+            OpenModule("20000", Sub(f)
+                                    Dim x = DirectCast(f, frmxetames)
+                                    x.TabControl1.SelectedTab = x.tab_albaranes
+                                    x.av_txtbuscar.Text = "vilesa"
+                                    x.av_btnbuscar.PerformClick()
+                                    Assert.Equal(1, x.av_dgvalbaranes.Rows.Count)
+                                    x.Close()
+                                End Sub)
+        Finally
+            SignInAgain()
+        End Try
     End Sub
 
     <Fact>
@@ -149,7 +196,7 @@ Public Class LordaroTests
     End Sub
 
     <Fact>
-    Public Sub Asset_NotFoundOrNoDescription_UploadsNothing()
+    Public Sub Asset_NotFoundUnansweredOrNoDescription_UploadsNothing()
         OpenModule("4000", Sub(f)
                                Dim a = DirectCast(f, AssetDocumentsForm)
                                LookUpAsset(a, 5)
@@ -157,10 +204,17 @@ Public Class LordaroTests
                                LookUpAsset(a, 3)
                                Assert.Equal("", a.txtactivo_nombre.Text)
                                a.btnactivo_Aceptar.PerformClick()
+                               LookUpAsset(a, 5)
+                               ' The server stops taking this login, so the next lookup gets no activo.
+                               Dim data As XmlDocument = Stubs.Data()
+                               data.SelectSingleNode("/lnxgest/users/user[username='admin']/password").InnerText = "changed"
+                               data.Save(Stubs.DataFile)
+                               LookUpAsset(a, 9)
+                               a.btnactivo_Aceptar.PerformClick()
                                a.Close()
-                           End Sub, Ui.No, Ui.Ok, Ui.Ok)
+                           End Sub, Ui.No, Ui.Ok, Ui.Ok, Ui.Ok)
         Assert.Equal({"Gestión y soporte", "¿Desea subir el archivo sin descripción?", "Activo no encontrado",
-                      "No se puede subir el archivo, seleccione un activo"}, Ui.Dialogs)
+                      "No se puede subir el archivo, seleccione un activo", "No se puede subir el archivo, seleccione un activo"}, Ui.Dialogs)
         Assert.Empty(Recorded())
     End Sub
 
@@ -201,18 +255,37 @@ Public Class LordaroTests
     End Sub
 
     <Fact>
-    Public Sub Bottles_AceptarWithEmptySearch_AsksForTheDescription()
+    Public Sub Bottles_AceptarWithEmptyDescription_AsksForIt()
         OpenModule("20000", Sub(f)
                                 Dim x = DirectCast(f, frmxetames)
                                 x.TabControl1.SelectedTab = x.tab_contratos
                                 x.cnt_txtbuscar.Text = "corchonor"
                                 x.cnt_btnbuscar.PerformClick()
-                                x.cnt_txtbuscar.Text = "  "
+                                x.txtdescripcion.Text = "  "
+                                x.cnt_btnaceptar.PerformClick()
+                                ' With the contract found, the search box may be emptied.
+                                x.cnt_txtbuscar.Text = ""
+                                x.txtdescripcion.Text = "Contrato firmado"
                                 x.cnt_btnaceptar.PerformClick()
                                 x.Close()
-                            End Sub, Ui.Ok)
-        Assert.Equal({"Gestión Botellas", "Escriba la descripción del fichero"}, Ui.Dialogs)
-        Assert.Empty(Recorded())
+                            End Sub, Ui.Ok, Ui.Wait, Ui.Ok)
+        Assert.Equal({"Gestión Botellas", "Escriba la descripción del fichero", "Subiendo fichero", "Fichero subido"}, Ui.Dialogs)
+        Assert.Equal("xetames_contract 601", Recorded().Select(Function(r) r("fichero_loc_module").InnerText & " " & r("fichero_loc_idlinea0").InnerText).Single())
+    End Sub
+
+    <Fact>
+    Public Sub Bottles_SearchWithAnAmpersand_FindsJustThatName()
+        OpenModule("20000", Sub(f)
+                                Dim x = DirectCast(f, frmxetames)
+                                For Each pestana In {(page:=x.tab_albaranes, box:=x.av_txtbuscar, buscar:=x.av_btnbuscar, grid:=x.av_dgvalbaranes, id:="504"),
+                                                     (page:=x.tab_contratos, box:=x.cnt_txtbuscar, buscar:=x.cnt_btnbuscar, grid:=x.cnt_dgvcontratos, id:="603")}
+                                    x.TabControl1.SelectedTab = pestana.page
+                                    pestana.box.Text = "García & Martín"
+                                    pestana.buscar.PerformClick()
+                                    Assert.Equal({pestana.id}, pestana.grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+                                Next
+                                x.Close()
+                            End Sub)
     End Sub
 
     <Fact>
