@@ -145,11 +145,11 @@ Public Class AssetDocumentsForm
                 txtactivo_vencimiento.Text = nodo.SelectSingleNode("fcaducidad").InnerText
 
                 ' Turns YYYY-MM-DD into DD/MM/YYYY. A value with fewer than two dashes, such as an
-                ' empty date, throws here.
+                ' empty date, is shown as it came.
                 varfcad = txtactivo_falta.Text.Split("-"c)
-                txtactivo_falta.Text = varfcad(2) & "/" & varfcad(1) & "/" & varfcad(0)
+                If varfcad.Length > 2 Then txtactivo_falta.Text = varfcad(2) & "/" & varfcad(1) & "/" & varfcad(0)
                 varfcad = txtactivo_vencimiento.Text.Split("-"c)
-                txtactivo_vencimiento.Text = varfcad(2) & "/" & varfcad(1) & "/" & varfcad(0)
+                If varfcad.Length > 2 Then txtactivo_vencimiento.Text = varfcad(2) & "/" & varfcad(1) & "/" & varfcad(0)
             Else
                 MsgBox("Activo no encontrado")
                 varlisto = 0

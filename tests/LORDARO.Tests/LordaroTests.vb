@@ -181,6 +181,10 @@ Public Class LordaroTests
     Public Sub Asset_ShowsItWithDayMonthYearDatesAndUploadsLinkedToIt()
         OpenModule("4000", Sub(f)
                                Dim a = DirectCast(f, AssetDocumentsForm)
+                               ' An asset with no expiry date shows none.
+                               LookUpAsset(a, 12)
+                               Assert.Equal("04/05/2020", a.txtactivo_falta.Text)
+                               Assert.Equal("", a.txtactivo_vencimiento.Text)
                                LookUpAsset(a, 5)
                                Assert.Equal("Portátil oficina", a.txtactivo_nombre.Text)
                                Assert.Equal("15/03/2021", a.txtactivo_falta.Text)
