@@ -1,11 +1,12 @@
 #!/usr/bin/env bash
 # Installs the Debian packages that a new machine lacks to build, run and test both programs:
-# Mono (runs the net48 programs), Xvfb (their screen), CUPS with CUPS-PDF (the printer's stand-in),
-# pyftpdlib (the FTP stand-in) and poppler-utils (the tests read the printed PDF).
+# Mono (runs the net48 programs), Xvfb (their screen), xdpyinfo (start.sh waits on the screen with it),
+# CUPS with CUPS-PDF (the printer's stand-in), pyftpdlib (the FTP stand-in) and poppler-utils (the
+# tests read the printed PDF).
 # The .NET SDK (build) and Mono's Microsoft.VisualBasic come with this kind of machine.
 set -eu
 need=()
-for p in mono-devel libgdiplus xvfb cups printer-driver-cups-pdf python3-pyftpdlib poppler-utils; do
+for p in mono-devel libgdiplus xvfb x11-utils cups printer-driver-cups-pdf python3-pyftpdlib poppler-utils; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then

@@ -33,10 +33,11 @@ cp "$here"/ftp/* "$run/ftp/"
 
 if [ -z "${DISPLAY:-}" ] && ! pgrep -f "Xvfb :99" >/dev/null; then
   rm -f /tmp/.X11-unix/X99 /tmp/.X99-lock
-  Xvfb :99 -screen 0 1024x768x24 -nolisten tcp >"$run/xvfb.log" 2>&1 &
+  Xvfb :99 -screen 0 1024x768x24 -nolisten tcp -noreset >"$run/xvfb.log" 2>&1 &
   echo $! >> "$run/pids"
-  waitfor Xvfb "[ -e /tmp/.X11-unix/X99 ]"
 fi
+# A client must get in, not just find the socket: a test process that cannot open the display fails whole.
+waitfor "X display ${DISPLAY:-:99}" "DISPLAY=${DISPLAY:-:99} xdpyinfo"
 
 if ! lpstat -r 2>/dev/null | grep -q 'is running'; then
   cupsd
