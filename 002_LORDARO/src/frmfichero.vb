@@ -1,5 +1,5 @@
 Public Class frmfichero
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btncancelar.Click
+    Private Sub btncancelar_Click(sender As Object, e As EventArgs) Handles btncancelar.Click
         Close()
     End Sub
 
