@@ -7,7 +7,7 @@ Imports System.Security.Cryptography
 
 Public Class frmprincipal
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmprincipal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LimpiaRejillaModulos()
         CargaXML()
         ' Argument 0 is the program path, so more than one argument means a file path was passed.
