@@ -262,8 +262,8 @@ Public Class frmprincipal
                         lblLogin.Text = "Login: " & oNode.SelectSingleNode("lnxuserdisplay").InnerText
                     Next
 
-                    Dim Nodesold As XmlNodeList = xmlwork.DocumentElement.SelectNodes("/obbemex/printjob")
-                    For Each oNode As XmlNode In Nodesold
+                    Dim NodesPrintjob As XmlNodeList = xmlwork.DocumentElement.SelectNodes("/obbemex/printjob")
+                    For Each oNode As XmlNode In NodesPrintjob
                         ListBox1.Items.Add(impresora & " - " & oNode.SelectSingleNode("jobfile").InnerText)
                         imprimirficheroftp(impresora, oNode.SelectSingleNode("jobfile").InnerText, impresoratipo)
                         fechahoy = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")

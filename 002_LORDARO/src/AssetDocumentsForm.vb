@@ -13,16 +13,16 @@ Public Class AssetDocumentsForm
         varlisto = 0
         '///////////////////////////////////////////////////////////////
         '// Establece la lista de propietarios
-        Dim dicPrioridad As New Dictionary(Of String, String)
+        Dim dicPropietarios As New Dictionary(Of String, String)
 
         ' Key "0" is what is sent as fichero_idpropietario when no owner is chosen. Add throws if
         ' LnxUserId is also "0".
-        dicPrioridad.Add("0", "-Sin especificar-")
-        dicPrioridad.Add(LnxUserId, lnxuser_display)
+        dicPropietarios.Add("0", "-Sin especificar-")
+        dicPropietarios.Add(LnxUserId, lnxuser_display)
 
         ' Binding the dictionary exposes key/value pairs, so the list shows Value while
         ' SelectedValue returns Key.
-        Me.CBPropietario.DataSource = New BindingSource(dicPrioridad, Nothing)
+        Me.CBPropietario.DataSource = New BindingSource(dicPropietarios, Nothing)
         Me.CBPropietario.DisplayMember = "Value"
         Me.CBPropietario.ValueMember = "Key"
 
@@ -299,21 +299,21 @@ Public Class AssetDocumentsForm
         Dim listadppal As XmlNodeList
         Dim nodo As XmlNode
         Dim idelemento As String
-        Dim idtercero As String
-        Dim idtitulo As String
+        Dim tercero As String
+        Dim titulo As String
         Dim ffecha As String
-        Dim idlink As String
+        Dim categoria As String
 
         listadppal = elemento.SelectNodes("/lnxgest/output/docum/documentacion")
 
         For Each nodo In listadppal
             idelemento = nodo.SelectSingleNode("id").InnerText
-            idtercero = nodo.SelectSingleNode("label_tercero").InnerText
-            idtitulo = nodo.SelectSingleNode("titulo").InnerText
+            tercero = nodo.SelectSingleNode("label_tercero").InnerText
+            titulo = nodo.SelectSingleNode("titulo").InnerText
             ffecha = nodo.SelectSingleNode("fmodificado").InnerText
-            idlink = nodo.SelectSingleNode("label_itcat").InnerText
+            categoria = nodo.SelectSingleNode("label_itcat").InnerText
 
-            Dim row1() As String = {idelemento, idtercero, idtitulo, ffecha, idlink}
+            Dim row1() As String = {idelemento, tercero, titulo, ffecha, categoria}
             DGVDocumentacion.Rows.Add(row1)
 
         Next nodo

@@ -158,16 +158,16 @@ Public Class frmprincipal
 
         Dim postreqreader As New StreamReader(postresponse.GetResponseStream)
 
-        Dim varLog As String
-        varLog = postreqreader.ReadToEnd
+        Dim varRespuesta As String
+        varRespuesta = postreqreader.ReadToEnd
         postresponse.Close()
 
-        txtXMLviewer.Text = varLog
+        txtXMLviewer.Text = varRespuesta
 
         ' The temp folder is created in CargaXML. CargaModulos overwrites this same file.
-        Dim tmpdir As String = Application.StartupPath & "\temp\temporal.xml"
+        Dim tmpfile As String = Application.StartupPath & "\temp\temporal.xml"
 
-        Dim objWriter As New System.IO.StreamWriter(tmpdir)
+        Dim objWriter As New System.IO.StreamWriter(tmpfile)
         objWriter.Write(txtXMLviewer.Text)
         objWriter.Close()
 
@@ -229,15 +229,15 @@ Public Class frmprincipal
 
         Dim postreqreader As New StreamReader(postresponse.GetResponseStream)
 
-        Dim varLog As String
-        varLog = postreqreader.ReadToEnd
+        Dim varRespuesta As String
+        varRespuesta = postreqreader.ReadToEnd
         postresponse.Close()
 
-        txtXMLviewer.Text = varLog
+        txtXMLviewer.Text = varRespuesta
 
-        Dim tmpdir As String = Application.StartupPath & "\temp\temporal.xml"
+        Dim tmpfile As String = Application.StartupPath & "\temp\temporal.xml"
 
-        Dim objWriter As New System.IO.StreamWriter(tmpdir)
+        Dim objWriter As New System.IO.StreamWriter(tmpfile)
         objWriter.Write(txtXMLviewer.Text)
         objWriter.Close()
 
@@ -251,7 +251,7 @@ Public Class frmprincipal
         ' nidboton is reset to -1 each time the list is loaded.
         nidboton = -1
 
-        Dim misnumeros As New List(Of Integer)(New Integer() {0, 2000, 4000, 20000})
+        Dim modulosvalidos As New List(Of Integer)(New Integer() {0, 2000, 4000, 20000})
 
         For Each xn As XmlNode In xnList
             mid = xn.SelectSingleNode("moduleid").InnerText
@@ -260,7 +260,7 @@ Public Class frmprincipal
             ' Only the module ids 0, 2000, 4000 and 20000 are listed, and these must match the
             ' cases in DGVModulos_Click. mid is a string and is converted to Integer for the
             ' lookup, so "2000" matches 2000.
-            If misnumeros.Contains(mid) Then
+            If modulosvalidos.Contains(mid) Then
                 DGVModulos.Rows.Add(mid, mdisplay)
             End If
 
