@@ -16,7 +16,6 @@ Public Class frmprincipal
     End Sub
     Private Sub cargaxmlprinters()
         Dim log As New System.IO.StreamWriter(rutaLOG, True)
-        Dim cadena As String
         Dim fechahoy As String
         Dim xmlprinters As String = Application.StartupPath & "\cfpc.xml"
 
@@ -61,7 +60,6 @@ Public Class frmprincipal
         ' Convert the input string to a byte array
         Dim hashedDataBytes As Byte()
         Dim sBuilder As New StringBuilder()
-        Dim cadena As String
         Dim fechahoy As String
 
         fechahoy = DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")
@@ -182,9 +180,8 @@ Public Class frmprincipal
         log.Close()
     End Sub
     Private Sub LeerTrabajosweb()
-        Dim cadena, surlutil, fechahoy As String
+        Dim cadena, fechahoy As String
         Dim log As New System.IO.StreamWriter(rutaLOG, True)
-        surlutil = surlxml
 
         tmrCheckweb.Enabled = False
         ProgressBar1.Value = 0
@@ -197,8 +194,6 @@ Public Class frmprincipal
         Dim impresora As String
         Dim impresoratipo As String
         Dim host As String
-        Dim xmltexto As String
-        Dim cadenabusca As String
         Dim xmlwork As New XmlDocument
 
         Dim request As HttpWebRequest
@@ -206,7 +201,6 @@ Public Class frmprincipal
         Dim reader As StreamReader
         Dim datastream As Stream
 
-        Dim cookies As System.Net.CookieContainer
         Dim cookieJar As New System.Net.CookieContainer
         Dim data As String
         Dim encoding As System.Text.UTF8Encoding
@@ -245,7 +239,6 @@ Public Class frmprincipal
                     response = DirectCast(request.GetResponse, HttpWebResponse)
 
                     cookieJar.Add(response.Cookies)
-                    cookies = cookieJar
                     reader = New StreamReader(response.GetResponseStream)
                     cadena = reader.ReadToEnd()
                     response.Close()
@@ -287,7 +280,6 @@ Public Class frmprincipal
         Dim rutadestino As String
         Dim impresoranombre As String
         Dim impresorawindows As String
-        Dim cookies As System.Net.CookieContainer
         Dim cookieJar As System.Net.CookieContainer
         Dim data As String
         Dim request As HttpWebRequest
@@ -334,7 +326,6 @@ Public Class frmprincipal
                     End If
 
                     If impresoratipo = "PDF" Then
-                        Dim processinfo As Long
                         Using myProcess As New Process
                             myProcess.StartInfo.FileName = rutadestino
                             myProcess.StartInfo.Verb = "PrintTo"
@@ -343,7 +334,6 @@ Public Class frmprincipal
                             myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
                             If myProcess.Start() Then
-                                processinfo = myProcess.Id
                                 enimpresion = Not myProcess.WaitForExit(5000)
                             Else
                                 ' The shell handed the file to a viewer that was already running.
@@ -356,7 +346,6 @@ Public Class frmprincipal
                     ' A file still being printed stays in the spool, which is emptied at the next start.
                     If Not enimpresion Then File.Delete(rutadestino)
 
-                    Dim respuestaXML As New XmlDocument
                     Dim cadena As String
 
                     host = surlxml & "index.php?killjob=" & nombrefichero
@@ -378,7 +367,6 @@ Public Class frmprincipal
                     response = DirectCast(request.GetResponse, HttpWebResponse)
 
                     cookieJar.Add(response.Cookies)
-                    cookies = cookieJar
 
                     reader = New StreamReader(response.GetResponseStream)
                     cadena = reader.ReadToEnd()
@@ -479,7 +467,6 @@ error1:
         Dim formatoString As New StringFormat
         formatoString.Alignment = StringAlignment.Near
 
-        Dim point = New Point(10, 10)
         Dim doc As New XmlDocument()
 
 

@@ -61,13 +61,9 @@ Public Class ThirdPartyForm
 
         LimpiaRejillaTerceros()
 
-        Dim lnxdata As String
-        lnxdata = UrlXml
-
         Dim xmlRespuesta As New XmlDocument
 
         Dim result As String
-        Dim cookie As CookieContainer
         Dim cookieJar As New CookieContainer()
 
         ' Escaping the user name and the search text keeps a & or = in them from splitting the form fields.
@@ -101,7 +97,6 @@ Public Class ThirdPartyForm
         Dim postresponse As HttpWebResponse
         postresponse = DirectCast(postReq.GetResponse(), HttpWebResponse)
         cookieJar.Add(postresponse.Cookies)
-        cookie = cookieJar
 
 
         Dim postreqreader As New StreamReader(postresponse.GetResponseStream())

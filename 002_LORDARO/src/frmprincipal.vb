@@ -66,9 +66,7 @@ Public Class frmprincipal
         Dim DirFiles() As String = Directory.GetFiles(UploadDir, "*.*") ' Get a list of files.
         Dim index As Integer
         For index = 0 To DirFiles.Length - 1
-            Dim ArchTemp As String
-            ArchTemp = DirFiles(index)
-            File.Delete(ArchTemp)
+            File.Delete(DirFiles(index))
         Next
 
         Dim sfichero As String
@@ -81,7 +79,6 @@ Public Class frmprincipal
         Dim xnList As XmlNodeList
         xnList = doc.DocumentElement.SelectNodes("/lnxgest/cfpc")
 
-        Dim sMostrar As String = ""
         For Each xn As XmlNode In xnList
 
             ' Each child element read here must exist in cfpc.xml.
@@ -118,11 +115,8 @@ Public Class frmprincipal
 
     Private Sub ObtenerIDUsuario()
 
-        Dim var_slnxserver As String = UrlXml
-
         Dim doc As New XmlDocument
 
-        Dim cookieJar As CookieContainer
         Dim tempCookies As New CookieContainer
 
         Dim postData As String = "lnx_username=" + Uri.EscapeDataString(slnxusername) + "&lnx_password=" + slnxpassword + "&lnx_module=print"
@@ -154,7 +148,6 @@ Public Class frmprincipal
         postresponse = CType(postReq.GetResponse, HttpWebResponse)
 
         tempCookies.Add(postresponse.Cookies)
-        cookieJar = tempCookies
 
         Dim postreqreader As New StreamReader(postresponse.GetResponseStream)
 
@@ -193,10 +186,8 @@ Public Class frmprincipal
     ''' </summary>
     Private Sub CargaModulos()
 
-        Dim var_slnxserver As String = UrlXml
         Dim doc As New XmlDocument
 
-        Dim cookieJar As CookieContainer
         Dim tempCookies As New CookieContainer
 
         Dim postData As String = "lnx_username=" + Uri.EscapeDataString(slnxusername) + "&lnx_password=" + slnxpassword + "&lnx_module=core&lnx_cmd=modules"
@@ -225,7 +216,6 @@ Public Class frmprincipal
         postresponse = CType(postReq.GetResponse, HttpWebResponse)
 
         tempCookies.Add(postresponse.Cookies)
-        cookieJar = tempCookies
 
         Dim postreqreader As New StreamReader(postresponse.GetResponseStream)
 
@@ -245,9 +235,6 @@ Public Class frmprincipal
         Dim xnList As XmlNodeList
         xnList = doc.DocumentElement.SelectNodes("/lnxgest/output/modules/module")
         Dim mid, mdisplay As String
-        Dim lnxprofile_id As Byte = 4
-        Dim lnxregistro As Long = -1
-        Dim lnxparent_id As Long = -1
         ' nidboton is reset to -1 each time the list is loaded.
         nidboton = -1
 

@@ -90,9 +90,7 @@ Public Class frmxetames
     ''' </summary>
     Private Sub av_btnbuscar_Click(sender As Object, e As EventArgs) Handles av_btnbuscar.Click
         Call av_LimpiaRejilla()
-        Dim lnx_url As String = UrlXml
         Dim xmlDoc As New XmlDocument
-        Dim cookieJar As CookieContainer
         Dim lnxcookieJarRequest As New CookieContainer 'inici objecte Cookie CARRO
         Dim sURIrequest As String = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=avsearch&lnx_search=" & Uri.EscapeDataString(av_txtbuscar.Text)
         Dim postData_bytes As Byte() = (New UTF8Encoding).GetBytes(sURIrequest)
@@ -116,7 +114,6 @@ Public Class frmxetames
         post_stream.Close()
         Dim hwresponse_object As Net.HttpWebResponse = hwrequest_object.GetResponse()
         lnxcookieJarRequest.Add(hwresponse_object.Cookies)
-        cookieJar = lnxcookieJarRequest
         Dim responseStream As StreamReader = New IO.StreamReader(hwresponse_object.GetResponseStream())
         Dim sResponsefromURL As String = responseStream.ReadToEnd
         hwresponse_object.Close()
@@ -176,9 +173,7 @@ Public Class frmxetames
     Private Sub cnt_btnbuscar_Click(sender As Object, e As EventArgs) Handles cnt_btnbuscar.Click
 
         Call cnt_limpiarejilla()
-        Dim lnx_url As String = UrlXml
         Dim xmlDoc As New XmlDocument
-        Dim cookieJar As CookieContainer
         Dim lnxcookieJarRequest As New CookieContainer 'inici objecte Cookie CARRO
         Dim sURIrequest As String = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=cntsearch&lnx_search=" & Uri.EscapeDataString(cnt_txtbuscar.Text)
         Dim postData_bytes As Byte() = (New UTF8Encoding).GetBytes(sURIrequest)
@@ -196,7 +191,6 @@ Public Class frmxetames
         post_stream.Close()
         Dim hwresponse_object As Net.HttpWebResponse = hwrequest_object.GetResponse()
         lnxcookieJarRequest.Add(hwresponse_object.Cookies)
-        cookieJar = lnxcookieJarRequest
         Dim responseStream As StreamReader = New IO.StreamReader(hwresponse_object.GetResponseStream())
         Dim sResponsefromURL As String = responseStream.ReadToEnd
         hwresponse_object.Close()
@@ -311,9 +305,7 @@ Public Class frmxetames
     Private Sub ret_btnbuscar_Click(sender As Object, e As EventArgs) Handles ret_btnbuscar.Click
 
         Call ret_limpiarejilla()
-        Dim lnx_url As String = UrlXml
         Dim xmlDoc As New XmlDocument
-        Dim cookieJar As CookieContainer
         Dim lnxcookieJarRequest As New CookieContainer 'inici objecte Cookie CARRO
         Dim sURIrequest As String = "lnx_username=" & Uri.EscapeDataString(slnxusername) & "&lnx_password=" & slnxpassword & "&lnx_module=xetames&lnx_cmd=retsearch&lnx_search=" & Uri.EscapeDataString(ret_txtbuscar.Text)
         Dim postData_bytes As Byte() = (New UTF8Encoding).GetBytes(sURIrequest)
@@ -331,7 +323,6 @@ Public Class frmxetames
         post_stream.Close()
         Dim hwresponse_object As Net.HttpWebResponse = hwrequest_object.GetResponse()
         lnxcookieJarRequest.Add(hwresponse_object.Cookies)
-        cookieJar = lnxcookieJarRequest
         Dim responseStream As StreamReader = New IO.StreamReader(hwresponse_object.GetResponseStream())
         Dim sResponsefromURL As String = responseStream.ReadToEnd
         hwresponse_object.Close()
