@@ -32,7 +32,7 @@ Public Class frmprincipal
         Else
             MsgBox("Seleccione archivo", vbCritical)
             If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                LNX_ruta_fichero_subir = OpenFileDialog1.FileName.ToString()
+                LNX_ruta_fichero_subir = OpenFileDialog1.FileName
                 txtrutafichero.Text = LNX_ruta_fichero_subir
             Else
                 End

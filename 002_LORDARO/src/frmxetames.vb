@@ -24,7 +24,7 @@ Public Class frmxetames
         ' Defaults to "-Sin especificar-", so fichero_idpropietario is "0" unless the user picks
         ' the current user.
         CBPropietario.SelectedIndex = 0
-        Me.txtdescripcion.Text = "" & modlordaro.varFecha & " " & modlordaro.varAsunto & ""
+        Me.txtdescripcion.Text = modlordaro.varFecha & " " & modlordaro.varAsunto
         ' With varFecha and varAsunto both empty, the line above gives a single space, which is
         ' cleared here. If only one is empty, a leading or trailing space remains, e.g. "x" and ""
         ' give "x ".
