@@ -229,7 +229,7 @@ Public Class AssetDocumentsForm
             Call frmprocesosubida.ShowDialog()
             Return
         Else
-            MsgBox("No se puede subir el archivo, seleccione un activo", 48)
+            MsgBox("No se puede subir el archivo, seleccione un activo", MsgBoxStyle.Exclamation)
         End If
 
     End Sub
