@@ -329,7 +329,7 @@ Public Class frmprincipal
                         Using myProcess As New Process
                             myProcess.StartInfo.FileName = rutadestino
                             myProcess.StartInfo.Verb = "PrintTo"
-                            myProcess.StartInfo.Arguments = Chr(34) & Rejilla.Rows(i).Cells(1).Value & Chr(34)
+                            myProcess.StartInfo.Arguments = ControlChars.Quote & Rejilla.Rows(i).Cells(1).Value & ControlChars.Quote
                             myProcess.StartInfo.CreateNoWindow = True
                             myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
@@ -397,7 +397,7 @@ error1:
 
     Private Sub tmrCheckweb_Tick(sender As Object, e As EventArgs) Handles tmrCheckweb.Tick
         If ProgressBar1.Value < ProgressBar1.Maximum Then
-            ProgressBar1.Value = Math.Min(ProgressBar1.Value + 100, ProgressBar1.Maximum)
+            ProgressBar1.Value = Math.Min(ProgressBar1.Value + tmrCheckweb.Interval, ProgressBar1.Maximum)
         Else
             ProgressBar1.Value = 0
             LeerTrabajosweb()
